@@ -38,12 +38,12 @@ Public Class IoCProgram
     Public Function WindsorExample() As IList(Of IEmployee)
         Dim windsorContainer As IWindsorContainer = New WindsorContainer()
 
-        windsorContainer.AddComponent("awConfig", GetType(IConfig), GetType(AdventureWorksConfig))
-        windsorContainer.AddComponent("data", GetType(IDataAccess), GetType(DataAccess))
-        windsorContainer.AddComponent("emp-info", GetType(EmployeeInformationRepository))
+        windsorContainer.Register(Component.For(GetType(IConfig)).ImplementedBy(GetType(AdventureWorksConfig)).Named("awConfig"))
+        windsorContainer.Register(Component.For(GetType(IDataAccess)).ImplementedBy(GetType(DataAccess)).Named("data"))
+        windsorContainer.Register(Component.For(GetType(EmployeeInformationRepository)).Named("emp-info"))
         ' Registered after DataAccess; the container resolves dependencies at Resolve time, so the
         ' order of these calls does not matter.
-        windsorContainer.AddComponent("sqlconn", GetType(IDbConnection), GetType(SqlConnection))
+        windsorContainer.Register(Component.For(GetType(IDbConnection)).ImplementedBy(GetType(SqlConnection)).Named("sqlconn"))
 
         Dim empInfoRepository As EmployeeInformationRepository = windsorContainer.Resolve(Of EmployeeInformationRepository)()
         Return empInfoRepository.GetEmployees()
