@@ -20,15 +20,21 @@ Public Class DataAccessTests
     End Sub
 
     <Fact>
-    Public Sub GetEmployeesTurnsNullIntoNothingReopensAndGivesAnEmptyListForNoRows()
+    Public Sub GetEmployeesTurnsNullIntoNothingReopensAlsoAfterABadRowAndGivesAnEmptyListForNoRows()
         Dim dataAccess As New DataAccess(New SqlConnection, New AdventureWorksConfig)
         Assert.Null(dataAccess.GetEmployees().Single(Function(e) e.EmployeeID = 3).Title)
         Assert.Equal(3, dataAccess.GetEmployees().Count)
-        Assert.Empty(New DataAccess(New SqlConnection, New NoRowsConfig).GetEmployees())
+        Dim config As New QueryConfig With {.Command = "SELECT 1 AS EmployeeID ,'A' AS FirstName ,'B' AS LastName ,NULL AS Title ,'no date' AS HireDate"}
+        Dim queryAccess As New DataAccess(New SqlConnection, config)
+        Assert.Throws(Of InvalidCastException)(Function() queryAccess.GetEmployees())
+        config.Command = "SELECT EmployeeID ,FirstName ,LastName ,Title ,HireDate FROM Employees WHERE FALSE"
+        Assert.Empty(queryAccess.GetEmployees())
     End Sub
 
-    Private Class NoRowsConfig
+    Private Class QueryConfig
         Implements IConfig
+
+        Public Command As String
 
         Public ReadOnly Property DBConnString() As String Implements IConfig.DBConnString
             Get
@@ -38,7 +44,7 @@ Public Class DataAccessTests
 
         Public ReadOnly Property GetEmployeesCommand() As String Implements IConfig.GetEmployeesCommand
             Get
-                Return "SELECT EmployeeID ,FirstName ,LastName ,Title ,HireDate FROM Employees WHERE FALSE"
+                Return Command
             End Get
         End Property
     End Class

@@ -27,16 +27,19 @@ Public Class DataAccess
             dbCommand.CommandText = _config.GetEmployeesCommand
             dbCommand.CommandType = CommandType.Text
             _dbConnection.Open()
-            Using dataReader As IDataReader = dbCommand.ExecuteReader
-                While dataReader.Read
-                    empCollection.Add(RehydrateEmployee(dataReader))
-                End While
-            End Using
-            ' The reader is already disposed here, and closing lets the next call open the
-            ' connection again.
-            If _dbConnection.State = ConnectionState.Open Then
-                _dbConnection.Close()
-            End If
+            Try
+                Using dataReader As IDataReader = dbCommand.ExecuteReader
+                    While dataReader.Read
+                        empCollection.Add(RehydrateEmployee(dataReader))
+                    End While
+                End Using
+            Finally
+                ' The reader is already disposed here, and closing, also after a failed query or
+                ' row, lets the next call open the connection again.
+                If _dbConnection.State = ConnectionState.Open Then
+                    _dbConnection.Close()
+                End If
+            End Try
         End Using
 
         Return empCollection
