@@ -11,14 +11,14 @@ Public Class IoCProgram
 
     Public Sub Run()
         ' Prints a rule of 35 asterisks.
-        Trace.WriteLine(String.Format("*").PadRight(35, "*"c))
+        Trace.WriteLine("*".PadRight(35, "*"c))
         Trace.WriteLine("")
         Dim people As IList(Of IEmployee) = WindsorConfigurationExample()
         For Each emp As IEmployee In people
             Trace.WriteLine("Name: " & emp.FirstName & " " & emp.LastName & ", Hired: " & emp.HireDate.ToShortDateString & ", Title:" & emp.Title)
         Next
         Trace.WriteLine("")
-        Trace.WriteLine(String.Format("*").PadRight(35, "*"c))
+        Trace.WriteLine("*".PadRight(35, "*"c))
         ' Flushes and closes the trace listeners once the list is written.
         Trace.Close()
     End Sub
