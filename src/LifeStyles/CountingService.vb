@@ -11,7 +11,7 @@ Public Class CountingService
     Private _amount As Integer = 0
 
     Public Sub AddAmount(ByVal amount As Integer) Implements ICountingService.AddAmount
-        Me._amount = (Me._amount + amount)
+        Me._amount = Me._amount + amount
     End Sub
 
     Public ReadOnly Property TotalCount() As Integer Implements ICountingService.TotalCount
