@@ -1,5 +1,4 @@
 Imports System.Data
-Imports System.Data.Sql
 Imports IoC.Library.Config
 
 Namespace DataUtility
